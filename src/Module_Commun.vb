@@ -4,7 +4,6 @@ Module Module_Commun
     Public PubSuiviAPIniON As Boolean ' ON si la clef a été initialisée, il n'y a pas à la relire dans la base de registre
     Public PubNivSuiviAP As Byte ' Indique le niveau de suivi d'application demandé 
 
-    Declare Function GetPrivateProfileString Lib "Kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Short, ByVal lpFileName As String) As Integer
 
     Declare Function WritePrivateProfileStringByKeyName Lib "Kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lplFileName As String) As Long
 #Region "Variables publiques "
@@ -481,7 +480,7 @@ ERREUR:
 
                         ' Faire le test pour tous les jours du mois (1 à 31)
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour01ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 1 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 1 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -489,7 +488,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour02ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 2 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 2 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -497,7 +496,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour03ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 3 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 3 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -505,7 +504,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour04ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 4 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 4 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -513,7 +512,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour05ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 5 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 5 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -521,7 +520,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour06ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 6 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 6 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -529,7 +528,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour07ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 7 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 7 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -537,7 +536,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour08ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 8 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 8 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -545,7 +544,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour09ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 9 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 9 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -553,7 +552,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour10ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 10 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 10 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -561,7 +560,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour11ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 11 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 11 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -569,7 +568,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour12ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 12 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 12 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -577,7 +576,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour13ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 13 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 13 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -585,7 +584,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour14ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 14 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 14 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -593,7 +592,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour15ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 15 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 15 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -601,7 +600,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour16ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 16 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 16 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -609,7 +608,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour17ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 17 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 17 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -617,7 +616,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour18ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 18 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 18 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -625,7 +624,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour19ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 19 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 19 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -633,7 +632,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour20ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 20 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 20 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -641,7 +640,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour21ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 21 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 21 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -649,7 +648,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour22ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 22 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 22 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -657,7 +656,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour23ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 23 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 23 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -665,7 +664,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour24ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 24 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 24 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -673,7 +672,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour25ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 25 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 25 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -681,7 +680,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour26ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 26 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 26 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -689,7 +688,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour27ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 27 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 27 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -697,7 +696,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour28ON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 28 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 28 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             If DateRet < DateHeureDernier Then
                                 DateRet = DateAdd("m", 1, DateRet)
                             End If
@@ -706,7 +705,7 @@ ERREUR:
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour29ON Then
                             If Month(DateDeReference) <> 2 Then
-                                DateRet = CStr(DateAdd(DateInterval.Day, 29 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                                DateRet = CStr(DateAdd(DateInterval.Day, 29 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                                 If DateRet < DateHeureDernier Then
                                     DateRet = DateAdd("m", 1, DateRet)
                                 End If
@@ -714,7 +713,7 @@ ERREUR:
                             Else
                                 ' Vérifier si l'année est bissextile
                                 If AnneeBisextileON(DateDeReference) Then
-                                    DateRet = CStr(DateAdd(DateInterval.Day, 29 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                                    DateRet = CStr(DateAdd(DateInterval.Day, 29 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                                     If DateRet < DateHeureDernier Then
                                         DateRet = DateAdd("m", 1, DateRet)
                                     End If
@@ -725,7 +724,7 @@ ERREUR:
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour30ON Then
                             If Month(DateDeReference) <> 2 Then
-                                DateRet = CStr(DateAdd(DateInterval.Day, 30 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                                DateRet = CStr(DateAdd(DateInterval.Day, 30 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
 
                                 If DateRet < DateHeureDernier Then
                                     DateRet = DateAdd("m", 1, DateRet)
@@ -738,7 +737,7 @@ ERREUR:
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).Jour31ON Then
                             Select Case Month(DateDeReference)
                                 Case 1, 3, 5, 7, 8, 10, 12
-                                    DateRet = CStr(DateAdd(DateInterval.Day, 31 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                                    DateRet = CStr(DateAdd(DateInterval.Day, 31 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                                     If DateRet < DateHeureDernier Then
                                         DateRet = DateAdd("m", 1, DateRet)
                                     End If
@@ -747,7 +746,7 @@ ERREUR:
                         End If
 
                         If s_TableCodeDeclencheur(IndexCodeDeclencheur).JourDernierON Then
-                            DateRet = CStr(DateAdd(DateInterval.Day, 1 - Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
+                            DateRet = CStr(DateAdd(DateInterval.Day, 1 - Microsoft.VisualBasic.Day(DateDeReference), DateDeReference.Date)) & " " & CStr(HeurePrevu)
                             DateRet = DateAdd(DateInterval.Month, 1, DateRet)
                             DateRet = DateAdd(DateInterval.Day, -1, DateRet)
                             If DateRet < DateHeureDernier Then

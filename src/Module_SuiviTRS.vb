@@ -446,15 +446,16 @@ Err_Renamed:
         SauvegarderUnParametre(PubParamApp.ChemEnNomFicLsCodeTRSClef, PubParamApp.ChemEnNomFicLsCodeTRS)
         'codeechange ajoute le 02/02/2023
         SauvegarderUnParametre(PubParamApp.DosEchgeGPSuiviTRSClef, PubParamApp.DosEchgeGPSuiviTRS)
+        SauvegarderUnParametre(PubParamApp.DossArcLogClef, PubParamApp.DossArcLog)
 
 
         ' The parameter file path is saved only when set, so an empty value never clears one
-        ' already stored.
+        ' already stored. "NonDefini" is saved too, and the four codes are saved with it.
         If String.IsNullOrEmpty(PubParamApp.ChemEnNomFicParAppli) = False Then
             'Ajout de la sauvegarde de ChemEnNomFicParAppli puisqu on demande par fichier parametre
             SauvegarderUnParametre(PubParamApp.ChemEnNomFicParAppliClef, PubParamApp.ChemEnNomFicParAppli)
-
-        ElseIf PubParamApp.ChemEnNomFicParAppli = "NonDefini" Then
+        End If
+        If PubParamApp.ChemEnNomFicParAppli = "NonDefini" Then
 
             SauvegarderUnParametre(PubParamApp.CodeTRSArretClef, PubParamApp.CodeTRSArret)
             SauvegarderUnParametre(PubParamApp.CodeTRSArretNRClef, PubParamApp.CodeTRSArretNR)

@@ -62,6 +62,24 @@ Friend Module OutilsTest
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function
 
+    ''' <summary> Exécute Action une fois, dès qu'une fenêtre T est ouverte : à lancer avant un ShowDialog. </summary>
+    Sub ApresOuverture(Of T As Form)(ByVal Action As Action(Of T))
+        Dim Minuterie As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Minuterie.Tick, Sub()
+                                       Dim Fenetre As T = FormOuvert(Of T)()
+                                       If Fenetre Is Nothing OrElse Not Fenetre.Visible Then Exit Sub
+                                       Minuterie.Dispose()
+                                       Action(Fenetre)
+                                   End Sub
+        Minuterie.Start()
+    End Sub
+
+    ''' <summary> L'écran de suivi ouvert, même caché (une fenêtre cachée quitte Application.OpenForms sous Mono). </summary>
+    Function FormSuivi() As Form_SuiviTRSMac
+        Dim Suivi As Form_SuiviTRSMac = Suivi_TRS_25.My.MyProject.Forms.m_Form_SuiviTRSMac
+        Return If(Suivi IsNot Nothing AndAlso Not Suivi.IsDisposed AndAlso Suivi.IsHandleCreated, Suivi, Nothing)
+    End Function
+
     Function Champ(ByVal Objet As Object, ByVal Nom As String) As Object
         Dim Type As Type = Objet.GetType()
         Do While Type IsNot Nothing
@@ -93,7 +111,7 @@ Friend Module OutilsTest
     ''' Crée un dossier d'essai : EchTab (liste des codes, ParAppli.Ini, Machines\M12.Txt au code
     ''' DPROD), EchGP et Logs, puis remplit PubParamApp comme le fait le démarrage.
     ''' </summary>
-    Function PreparerDossier(Optional ByVal LignesIni As String = "") As String
+    Function PreparerDossier(Optional ByVal LignesParAppli As String = "", Optional ByVal LignesParEcran As String = "TaillePoliceBoutonCodeTRS=0" & vbCrLf) As String
         Dim Dossier As String = Path.Combine(Path.GetTempPath(), "SuiviTRS25_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(Dossier, "EchTab", "Machines"))
         Directory.CreateDirectory(Path.Combine(Dossier, "EchGP"))
@@ -103,7 +121,8 @@ Friend Module OutilsTest
                           "ATTMAT|Attente matière|16711680|1" & vbCrLf & "NETT|Nettoyage|8421504|0" & vbCrLf, Text.Encoding.GetEncoding(1252))
         File.WriteAllText(Path.Combine(Dossier, "EchTab", "ParAppli.Ini"),
                           "[ParAppli]" & vbCrLf & "CodeTRSTravail=DPROD" & vbCrLf & "CodeTRSReglage=REGL" & vbCrLf &
-                          "CodeTRSArretNormal=ARRET" & vbCrLf & "CodeTRSArret=ARRETNR" & vbCrLf & LignesIni, Text.Encoding.GetEncoding(1252))
+                          "CodeTRSArretNormal=ARRET" & vbCrLf & "CodeTRSArret=ARRETNR" & vbCrLf & LignesParAppli &
+                          "[ParEcran]" & vbCrLf & LignesParEcran, Text.Encoding.GetEncoding(1252))
         EcrireFichierMachine(Dossier, "DPROD|65280|0")
         PubComInterceptionErrON = False
         PubParamApp = Nothing
@@ -153,7 +172,7 @@ Friend Module OutilsTest
     ''' <summary> Ferme toutes les fenêtres ouvertes et remet l'interception d'erreur à Faux. </summary>
     Sub FermerTout()
         SurFilUI(Sub()
-                     For Each Fenetre As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                     For Each Fenetre As Form In Application.OpenForms.Cast(Of Form)().Concat({FormSuivi()}).Where(Function(f) f IsNot Nothing).ToList()
                          Fenetre.Close()
                      Next
                      Application.DoEvents()

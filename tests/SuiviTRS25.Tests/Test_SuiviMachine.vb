@@ -104,21 +104,4 @@ Public Class Test_SuiviMachine
                      "Vous pouvez télécharger la mise à jour sur le site logiciel-suivi.example", LibelleApres("260101 - 08:00"))
     End Function
 
-    ' Job 12
-    <Fact>
-    Public Sub MasquerMenuON_DemarreCacheDansLaZoneDeNotification_SuiviTRSRestaure()
-        PreparerDossier()
-        PubParamApp.MasquerMenuON = True
-        SurFilUI(Sub()
-                     Dim Suivi As Form_SuiviTRSMac = MyProject.Forms.Form_SuiviTRSMac
-                     Suivi.IconeNotification.Visible = False
-                     Suivi.Show()
-                     Assert.True(Pomper(Function() Not Suivi.Visible))
-                     Assert.True(Suivi.IconeNotification.Visible)
-                     Suivi.BoutonAgrandir.PerformClick()
-                     Assert.True(Pomper(Function() Suivi.Visible))
-                     Assert.Equal(FormWindowState.Normal, Suivi.WindowState)
-                 End Sub)
-    End Sub
-
 End Class

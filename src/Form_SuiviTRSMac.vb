@@ -26,19 +26,9 @@ GestionErreurPg:
         PubComMessErrStandard24(VMetErr.ReflectedType.Name & "." & VMetErr.Name, VepErr, True)
     End Sub
 
-    Private Sub BoutonFermer_Click(sender As Object, e As EventArgs) Handles BoutonFermer.Click
+    Private Sub BoutonFermer_Click(sender As Object, e As EventArgs) Handles BoutonFermer.Click, BoutonQuitter.Click
         If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         'On Ferme le form 
-        QuitterApplication()
-        Exit Sub
-GestionErreurPg:
-        Dim VepErr As ErrObject = Err
-        Dim VMetErr As System.Reflection.MethodBase = System.Reflection.MethodInfo.GetCurrentMethod()
-        PubComMessErrStandard24(VMetErr.ReflectedType.Name & "." & VMetErr.Name, VepErr, True)
-    End Sub
-
-    Private Sub BoutonQuitter_Click(sender As Object, e As EventArgs) Handles BoutonQuitter.Click
-        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         QuitterApplication()
         Exit Sub
 GestionErreurPg:

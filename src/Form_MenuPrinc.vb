@@ -96,7 +96,8 @@ ErrorHandler:
                                "Donnée obligatoire!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             ' The dialog is reused and starts in the tablet folder chosen just above.
             FolderDlg.SelectedPath = PubParamApp.ChemEtNomTabTRS
-            FolderDlg.ShowDialog()
+            ' Cancel leaves the tablet folder in SelectedPath, so it quits here as an empty answer does.
+            If FolderDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
             titre = FolderDlg.SelectedPath
             If String.IsNullOrEmpty(titre) Then QuitterApplication()
             PubParamApp.DosEchgeGPSuiviTRS = titre
@@ -120,7 +121,8 @@ ErrorHandler:
                                 & vbCrLf & "Voir le dossier Machines", "Donnée obligatoire!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FichierDlg.Filter = "Fichier texte (*.txt)|*.txt"
             FichierDlg.InitialDirectory = PubParamApp.ChemEtNomTabTRS
-            FichierDlg.ShowDialog()
+            ' Cancel leaves the file chosen before in FileName, so it quits here as an empty answer does.
+            If FichierDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
             titre = FichierDlg.FileName
             If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
             PubParamApp.FicCodeMacSuivi = titre
@@ -137,7 +139,7 @@ ErrorHandler:
             Else
                 FichierDlg.Filter = "Fichier ini (*.Ini)|*.Ini"
                 FichierDlg.InitialDirectory = PubParamApp.ChemEtNomTabTRS
-                FichierDlg.ShowDialog()
+                If FichierDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
                 titre = FichierDlg.FileName
                 If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
                 PubParamApp.ChemEnNomFicParAppli = titre

@@ -141,8 +141,8 @@ TraitErr:
         ' File choice, limited to .txt files.
         Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
         FileBrowserDialog.Filter = "Fichier texte (*.txt)|*.txt"
-        ' The box holds a file path but is given as the starting directory.
-        FileBrowserDialog.InitialDirectory = FicCodeMacSuivi.Text
+        ' The box holds a file path, so the dialog starts in that file's folder.
+        If String.IsNullOrEmpty(FicCodeMacSuivi.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(FicCodeMacSuivi.Text)
         FileBrowserDialog.ShowDialog()
         Dim Resultat As String = FileBrowserDialog.FileName
         ' FileName stays empty on Cancel, so the box keeps its previous value.
@@ -165,7 +165,7 @@ TraitErr:
         If PubComInterceptionErrON Then On Error GoTo TraitErr
         Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
         FileBrowserDialog.Filter = "Fichier texte (*.txt)|*.txt"
-        FileBrowserDialog.InitialDirectory = ChemEnNomFicLsCodeTRS.Text
+        If String.IsNullOrEmpty(ChemEnNomFicLsCodeTRS.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicLsCodeTRS.Text)
         FileBrowserDialog.ShowDialog()
         Dim Resultat As String = FileBrowserDialog.FileName
         If String.IsNullOrEmpty(Resultat) Then Exit Sub
@@ -188,7 +188,7 @@ TraitErr:
         Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
         ' Only .Ini files are offered for the application settings file.
         FileBrowserDialog.Filter = "Fichier Ini (*.Ini)|*.Ini"
-        FileBrowserDialog.InitialDirectory = ChemEnNomFicParAppli.Text
+        If String.IsNullOrEmpty(ChemEnNomFicParAppli.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicParAppli.Text)
         FileBrowserDialog.ShowDialog()
         Dim Resultat As String = FileBrowserDialog.FileName
         If String.IsNullOrEmpty(Resultat) Then Exit Sub

@@ -77,16 +77,16 @@ BoutonTRSSurClic_Err:
       'De haut de zone
       TopFirstBout = LabelDebutZoneBouton.Top
       ' NbLig is the number of rows, four boxes per row. For example, 8 codes give 2 rows and 9
-      ' codes give 3. With NbCodeTRS = 0, NbLig is 0 and CInt overflows on the division below.
+      ' codes give 3. With NbCodeTRS = 0, NbLig is 0 and the division below takes one row.
       If Int(PubParamApp.NbCodeTRS / 4) = PubParamApp.NbCodeTRS / 4 Then
          NbLig = CInt(PubParamApp.NbCodeTRS / 4)
       Else
-         NbLig = CInt(PubParamApp.NbCodeTRS / 4 + 1)
+         NbLig = PubParamApp.NbCodeTRS \ 4 + 1
       End If
       ' The space between the top of the button zone and the cancel button is shared among the
       ' rows, with a gap of 10. At the design size with 3 rows: (266 - 84) / 3 = 61, minus 10
       ' gives 51.
-      HBout = CInt((BoutonAnnulerSaisie.Top - TopFirstBout) / NbLig)
+      HBout = CInt((BoutonAnnulerSaisie.Top - TopFirstBout) / Math.Max(NbLig, 1))
       'Avec un intervalle de 10
       HBout = HBout - 10
 

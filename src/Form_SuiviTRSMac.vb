@@ -133,6 +133,7 @@ GestionErreurPg:
         Dim Port As Integer = 0
         Dim VChaineMESTrame As String = ""
         Dim CptMac As Integer = 0
+        Dim VLectureFichier As System.IO.StreamReader = Nothing
         ' The Changed event can arrive while the writer still holds the file, so there is a short
         ' pause before reading it.
         Threading.Thread.Sleep(99)
@@ -142,7 +143,7 @@ GestionErreurPg:
                 '------------------- Suivi Code TRS Routine ------- 
                 VContenuDuFichier = ""
                 If Not IO.File.Exists(FichierDetecte.FullPath) Then Exit Sub
-                Dim VLectureFichier As New System.IO.StreamReader(FichierDetecte.FullPath)
+                VLectureFichier = New System.IO.StreamReader(FichierDetecte.FullPath)
                 Do
                     VLigneDuFichier = VLectureFichier.ReadLine
                     If Not String.IsNullOrEmpty(VLigneDuFichier) Then
@@ -168,7 +169,7 @@ GestionErreurPg:
                 'La routine vérifier si c'est un chgt de code TRS ou un controle validation Flash
                 'Trame type : IpServeur;PortEnvoi;Trame de message
                 If Not IO.File.Exists(FichierDetecte.FullPath) Then Exit Sub
-                Dim VLectureFichier As New System.IO.StreamReader(FichierDetecte.FullPath)
+                VLectureFichier = New System.IO.StreamReader(FichierDetecte.FullPath)
                 Do
                     VLigneDuFichier = VLectureFichier.ReadLine
                     If Not String.IsNullOrEmpty(VLigneDuFichier) Then
@@ -199,6 +200,7 @@ GestionErreurPg:
         Exit Sub
 
 GestionErreurPg:
+        If VLectureFichier IsNot Nothing Then VLectureFichier.Close()
         Dim VepErr As ErrObject = Err
         Dim VMetErr As System.Reflection.MethodBase = System.Reflection.MethodInfo.GetCurrentMethod()
         PubComMessErrStandard24(VMetErr.ReflectedType.Name & "." & VMetErr.Name, VepErr, True)

@@ -391,11 +391,11 @@ ERREUR:
 
                     Case 1 ' Date déterminé
 
-                        DateRet = CStr(s_TableCodeDeclencheur(IndexCodeDeclencheur).DateDebutDeclencheur) & CStr(HeurePrevu)
+                        DateRet = CStr(s_TableCodeDeclencheur(IndexCodeDeclencheur).DateDebutDeclencheur) & " " & CStr(HeurePrevu)
 
                     Case 2 ' Tous les jours
 
-                        DateRet = CStr(Now.Date) & " " & CStr(HeurePrevu)
+                        DateRet = CStr(DateDeReference.Date) & " " & CStr(HeurePrevu)
                         ' Si avant le nouvelle date Then rajouter une journée ;
                         If DateRet < DateHeureDernier Then
                             DateRet = DateAdd(DateInterval.Day, 1, DateRet)
@@ -1303,6 +1303,7 @@ ERREUR:
             If NePasVoirErreurON = False Then
                 MsgBox("Il manque le nom du fichier!", MsgBoxStyle.Critical, "Module_Commun.EnregistrerParametreDansFichierIni")
             End If
+            Exit Function
         End If
 
         If String.IsNullOrEmpty(NomSection) Then
@@ -1310,6 +1311,7 @@ ERREUR:
             If NePasVoirErreurON = False Then
                 MsgBox("Il manque le nom de la section!", MsgBoxStyle.Critical, "Module_Commun.EnregistrerParametreDansFichierIni")
             End If
+            Exit Function
         End If
 
         If String.IsNullOrEmpty(NomClef) Then
@@ -1317,6 +1319,7 @@ ERREUR:
             If NePasVoirErreurON = False Then
                 MsgBox("Il manque le nom de la clef!", MsgBoxStyle.Critical, "Module_Commun.EnregistrerParametreDansFichierIni")
             End If
+            Exit Function
         End If
 
         If String.IsNullOrEmpty(Valeur) Then
@@ -1324,6 +1327,7 @@ ERREUR:
             If NePasVoirErreurON = False Then
                 MsgBox("Il manque la valeur", MsgBoxStyle.Critical, "Module_Commun.EnregistrerParametreDansFichierIni")
             End If
+            Exit Function
         End If
 
         ' Enregistrer le paramètre
@@ -1390,6 +1394,13 @@ ERREUR:
         Else
             CheminEtNomFichierEmail = BvCheminFichierEmail & "\" & Format(Now, "MMddHHmmss") & ".ML"
         End If
+        ' A message queued in the same second as another gets a counter, so neither file is overwritten.
+        Dim NomSansExtension As String = Left(CheminEtNomFichierEmail, Len(CheminEtNomFichierEmail) - 3)
+        i = 0
+        Do While System.IO.File.Exists(CheminEtNomFichierEmail)
+            i = i + 1
+            CheminEtNomFichierEmail = NomSansExtension & "_" & i & ".ML"
+        Loop
 
         'Entrer le texte dans le nouveau fichier créé
         Dim Texte As String
@@ -1682,6 +1693,7 @@ ERREUR:
                 End If
                 EnvoyerEmailAutoOri.PbPieceJointeON = True
                 EnvoyerEmailAutoOri.EnvoiOK = False
+                monMessage.Dispose()
                 Exit Function
             End If
 
@@ -1706,6 +1718,7 @@ ERREUR:
                 End If
                 EnvoyerEmailAutoOri.PbPieceJointeASupON = True
                 EnvoyerEmailAutoOri.EnvoiOK = False
+                monMessage.Dispose()
                 Exit Function
             End If
             monMessage.Attachments.Add(New System.Net.Mail.Attachment(FichierPieceJointe) With {
@@ -1744,6 +1757,7 @@ ERREUR:
         End If
         EnvoyerEmailAutoOri.EnvoiOK = False
         EnvoyerEmailAutoOri.MessErr = MesTpErr
+        If monMessage IsNot Nothing Then monMessage.Dispose()
     End Function
     ''' <summary>
     ''' Procedure gére l'envoi d'un Email en trouvant tous les paramètres SMTP de Windows ou de l'application
@@ -1908,7 +1922,15 @@ ERREUR:
 
         monMessage.Body = bodyBuilder.ToMessageBody()
 
-        monMessage.Priority = Importance
+        ' MailPriority counts Normal, Low, High and MessagePriority NonUrgent, Normal, Urgent, so each is named.
+        Select Case Importance
+            Case Net.Mail.MailPriority.Low
+                monMessage.Priority = MimeKit.MessagePriority.NonUrgent
+            Case Net.Mail.MailPriority.High
+                monMessage.Priority = MimeKit.MessagePriority.Urgent
+            Case Else
+                monMessage.Priority = MimeKit.MessagePriority.Normal
+        End Select
 
         ' Envoi l'Email
         mailTransport = New MailKit.Net.Smtp.SmtpClient
@@ -2028,6 +2050,7 @@ ERREUR:
         Exit Function
 ERREUR:
         EnvoyerUnFichierSurServeurFTP = 100
+        If ChargeLecteur IsNot Nothing Then ChargeLecteur.Close()
 
     End Function
 

@@ -102,6 +102,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
+        If MonLect IsNot Nothing Then MonLect.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -196,6 +197,7 @@ Err_Renamed:
         ClientInit = Nothing
         Exit Sub
 Err_Renamed:
+        If ClientInit IsNot Nothing Then ClientInit.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -256,7 +258,8 @@ ReReadErr:
                         '     on a le code pour interpretrer texteaff !!!!
                         If BoTxtAff = False Then
                             ' A closing tag is matched on the name held at index 1, not on its own
-                            ' name, and then pops one level.
+                            ' name, and then clears and pops one level, so that closing the outer
+                            ' tag does not run the last key again.
                             Select Case UCase$(StMotCle(1))
                                 ' Gathered text keeps the CrLf added after each content line, so
                                 ' Version ends with one.
@@ -278,12 +281,15 @@ ReReadErr:
                                     StFicMac.TexteAff = TxtAffEncour
                             End Select
 
+                            StMotCle(BvIndexMotCle) = ""
                             BvIndexMotCle = BvIndexMotCle - 1
 
                         ElseIf LignLec = "</TexteAff>" Then
 
                             StFicMac.TexteAff = TxtAffEncour
                             BoTxtAff = False
+                            StMotCle(BvIndexMotCle) = ""
+                            BvIndexMotCle = BvIndexMotCle - 1
                         End If
                     Else
 
@@ -327,6 +333,7 @@ ReReadErr:
 
         Loop Until LignLec Is Nothing
         MonFichierLecSuiviPrt1.Close()
+        MonFichierLecSuivi.Close()
 
         'test des 2 codes TRS récupérés
         BoChgttRS = False
@@ -382,6 +389,7 @@ Err_Renamed:
         NEssai = NEssai + 1
         If NEssai < 10 Then
             If MonFichierLecSuivi IsNot Nothing Then MonFichierLecSuivi.Close()
+            If MonFichierLecSuiviPrt1 IsNot Nothing Then MonFichierLecSuiviPrt1.Close()
             System.Threading.Thread.Sleep(99)
             Resume ReReadErr
         End If
@@ -530,6 +538,7 @@ Err_Renamed:
         ' On failure the handler runs and the function returns False, its default.
         Return True
 Err_Renamed:
+        If MonFicStreamWri IsNot Nothing Then MonFicStreamWri.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)

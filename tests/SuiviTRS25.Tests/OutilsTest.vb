@@ -160,8 +160,8 @@ Friend Module OutilsTest
     Sub EcrireFichierMachine(ByVal Dossier As String, ByVal ChampCodeTRS As String)
         File.WriteAllText(Path.Combine(Dossier, "EchTab", "Machines", "M12.Txt"),
                           "<Machine>" & vbCrLf & "<Version>" & vbCrLf & "2" & vbCrLf & "</Version>" & vbCrLf &
-                          "<CodeTRS>" & vbCrLf & ChampCodeTRS & vbCrLf & "</CodeTRS>" & vbCrLf &
-                          "<TexteAff>" & vbCrLf & "OF 1234" & vbCrLf & "</TexteAff>" & vbCrLf & "</Machine>" & vbCrLf)
+                          "<TexteAff>" & vbCrLf & "OF 1234" & vbCrLf & "</TexteAff>" & vbCrLf &
+                          "<CodeTRS>" & vbCrLf & ChampCodeTRS & vbCrLf & "</CodeTRS>" & vbCrLf & "</Machine>" & vbCrLf)
     End Sub
 
     Function LireJournal(ByVal NomFichier As String) As String

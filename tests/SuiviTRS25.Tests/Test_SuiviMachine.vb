@@ -38,6 +38,8 @@ Public Class Test_SuiviMachine
                      Assert.Null(FormOuvert(Of Form_SuiviTRSChoixCodeTRS)())
                      EcrireFichierMachine(Dossier, "ARRETNR|255|0")
                      Assert.True(Pomper(Function() FormOuvert(Of Form_SuiviTRSChoixCodeTRS)() IsNot Nothing))
+                     ' Une fois lu, le fichier n'est plus tenu ouvert : la machine peut le prendre seule.
+                     File.Open(Path.Combine(Dossier, "EchTab", "Machines", "M12.Txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
                      EcrireFichierMachine(Dossier, "PANNE|255|0")
                      Assert.True(Pomper(Function() FormOuvert(Of Form_SuiviTRSChoixCodeTRS)() Is Nothing))
                  End Sub)

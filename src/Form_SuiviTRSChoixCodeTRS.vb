@@ -54,7 +54,7 @@ BoutonTRSSurClic_Err:
 
    Private Sub Form_SuiviTRSChoixCodeTRS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
       If PubComInterceptionErrON = True Then
-         On Error GoTo Form_ModeEtTRS_Load_Err
+         On Error GoTo Form_SuiviTRSChoixCodeTRS_Load_Err
       End If
 
       Dim CmptBout As Integer
@@ -198,7 +198,7 @@ BoutonTRSSurClic_Err:
 
       Exit Sub
 
-Form_ModeEtTRS_Load_Err:
+Form_SuiviTRSChoixCodeTRS_Load_Err:
       Dim MsgErr As ErrObject = Err()
       Dim MethodeEnCours As System.Reflection.MethodBase = System.Reflection.MethodBase.GetCurrentMethod()
 

@@ -14,7 +14,7 @@ Module Module_SuiviTRS
     Function ApplicationRenvoiNom() As String
         ' When error trapping is on, a failure jumps to the label below with no Return, so the
         ' caller then gets Nothing.
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         '----------------------------------------------------------------------------------------------------------------------------------------
         Static NomAppli As String = ""
         '----------------------------------------------------------------------------------------------------------------------------------------
@@ -25,13 +25,13 @@ Module Module_SuiviTRS
         End If
 
         Return NomAppli
-Err_Renamed:
+GestionErreurPg:
     End Function
 
     Sub InitialiseLesComposantsNecessaire()
         ' Vérifications des paramètres enregistrés pour mettre à jour la liste codeTRS et les couleur de boutons
         '----------------------------------------------------------------------------------------------------------------------------------------
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         Dim MonLect As StreamReader
         Dim BvParamCharg As String
         Dim Tablettre() As String
@@ -101,7 +101,7 @@ Err_Renamed:
         MonLect = Nothing
         Exit Sub
 
-Err_Renamed:
+GestionErreurPg:
         If MonLect IsNot Nothing Then MonLect.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
@@ -174,7 +174,7 @@ Err_Renamed:
     ''' <param name="Message"></param>
     Sub EnvoiMessageUDP(ByVal AdresseIP As String, ByVal NoPort As Integer,
                          ByVal Message As String)
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         '----------------------------------------------------------------------------------------------------------------------------------------
         Dim ClientInit As System.Net.Sockets.UdpClient
         Dim DataSend As Byte()
@@ -196,7 +196,7 @@ Err_Renamed:
         ClientInit.Close()
         ClientInit = Nothing
         Exit Sub
-Err_Renamed:
+GestionErreurPg:
         If ClientInit IsNot Nothing Then ClientInit.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
@@ -211,7 +211,7 @@ Err_Renamed:
         '----------------------------------------------------------------------------------------------------------------------------------------
         'Lecture de fichier de la version 2 fichier plus spacieux
         '----------------------------------------------------------------------------------------------------------------------------------------
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         Dim MonFichierLecSuiviStream As FileStream
         Dim MonFichierLecSuivi As StreamReader
         Dim MonFichierLecSuiviStreamPrt1 As FileStream
@@ -378,7 +378,7 @@ ReReadErr:
         Exit Function
 
 
-Err_Renamed:
+GestionErreurPg:
         varErr = Err()
         Dim MethodeEnCours As System.Reflection.MethodBase
         MethodeEnCours = MethodBase.GetCurrentMethod()
@@ -404,7 +404,7 @@ Err_Renamed:
     Sub PlacerApplicationDevant()
         '----------------------------------------------------------------------------------------------------------------------------------------
 
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
 
 
         ' AppActivate by process Id brings this process's main window forward. With no window, it
@@ -413,7 +413,7 @@ Err_Renamed:
         Exit Sub
 
 
-Err_Renamed:
+GestionErreurPg:
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -422,7 +422,7 @@ Err_Renamed:
         ' FORM1 - Quitter : bouton chgmt de TRS
         '----------------------------------------------------------------------------------------------------------------------------------------
 
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         ' Logged before End, because End stops the process at once: no form closing events,
         ' Finally blocks or later code run.
         EnregistreLesLogPrg("Suivi", "Fermeture application demandées par l'utilisateur")
@@ -430,7 +430,7 @@ Err_Renamed:
         End
         Exit Sub
 
-Err_Renamed:
+GestionErreurPg:
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -443,7 +443,7 @@ Err_Renamed:
         ' la fonction SauvegarderUnParametre
         '----------------------------------------------------------------------------------------------------------------------------------------
 
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
 
         EnregistreLesLogPrg("Suivi", "Enregistrement des paramètres")
 
@@ -472,7 +472,7 @@ Err_Renamed:
         End If
         Exit Sub
 
-Err_Renamed:
+GestionErreurPg:
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -485,7 +485,7 @@ Err_Renamed:
         Dim BvValParamEnr As String
         '----------------------------------------------------------------------------------------------------------------------------------------
 
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
 
 
         'd'abord on vérifie si le paramètre a changé ou non.
@@ -501,7 +501,7 @@ Err_Renamed:
         Microsoft.Win32.Registry.SetValue(PubParamApp.NomClefSuivTRS25, BvNomParam, BvValeurParam)
         Exit Sub
 
-Err_Renamed:
+GestionErreurPg:
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()
         PubComMessErrStandard24(MethodeEnCours.ReflectedType.Name & "." & MethodeEnCours.Name, varErr, True)
@@ -516,7 +516,7 @@ Err_Renamed:
         Dim NomFicEchng As String
         '----------------------------------------------------------------------------------------------------------------------------------------
 
-        If PubComInterceptionErrON Then On Error GoTo Err_Renamed
+        If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
 
         'on s'attache à recherche du nom du fichier à créer
         If Right$(PubParamApp.DosEchgeGPSuiviTRS, 1) = "\" Then
@@ -537,7 +537,7 @@ Err_Renamed:
         MonFicStreamWri.Close()
         ' On failure the handler runs and the function returns False, its default.
         Return True
-Err_Renamed:
+GestionErreurPg:
         If MonFicStreamWri IsNot Nothing Then MonFicStreamWri.Close()
         Dim varErr As ErrObject = Err()
         Dim MethodeEnCours As MethodBase = MethodBase.GetCurrentMethod()

@@ -33,44 +33,44 @@ TraitErr:
     Private Sub EnregistrerLesParametre_Click(sender As Object, e As EventArgs) Handles EnregistrerLesParametre.Click
         If PubComInterceptionErrON Then On Error GoTo TraitErr
         ' Counts the changed parameters. There are at most six, so a Byte cannot overflow.
-        Dim Flag As Byte = 0
+        Dim NbParamModif As Byte = 0
         ' Each box is compared with the stored value, not with what it showed on load. A field
         ' edited and then put back does not count as a change.
         If PubParamApp.ChemEtNomTabTRS <> ChemEtNomTabTRS.Text Then
             PubParamApp.ChemEtNomTabTRS = ChemEtNomTabTRS.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         If PubParamApp.DosEchgeGPSuiviTRS <> DosEchgeGPSuiviTRS.Text Then
             PubParamApp.DosEchgeGPSuiviTRS = DosEchgeGPSuiviTRS.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         If PubParamApp.FicCodeMacSuivi <> FicCodeMacSuivi.Text Then
             PubParamApp.FicCodeMacSuivi = FicCodeMacSuivi.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         If PubParamApp.ChemEnNomFicLsCodeTRS <> ChemEnNomFicLsCodeTRS.Text Then
             PubParamApp.ChemEnNomFicLsCodeTRS = ChemEnNomFicLsCodeTRS.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         If PubParamApp.ChemEnNomFicParAppli <> ChemEnNomFicParAppli.Text Then
             PubParamApp.ChemEnNomFicParAppli = ChemEnNomFicParAppli.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         If PubParamApp.DossArcLog <> DossArcLog.Text Then
             PubParamApp.DossArcLog = DossArcLog.Text
-            Flag += 1
+            NbParamModif += 1
         End If
         ' With nothing changed, nothing is saved and the form stays open.
-        If Flag = 0 Then
+        If NbParamModif = 0 Then
             MessageBox.Show(Form.ActiveForm, "Aucune modification de paramètres", "POUR INFO", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
         Dim MessNbParamModif As String
-        If Flag = 1 Then
+        If NbParamModif = 1 Then
             MessNbParamModif = "1 paramètre a été modifié!"
         Else
-            ' For example, Flag = 3 gives "3 paramètres ont été modifiés!".
-            MessNbParamModif = Format(Flag, "0") & " paramètres ont été modifiés!"
+            ' For example, NbParamModif = 3 gives "3 paramètres ont été modifiés!".
+            MessNbParamModif = Format(NbParamModif, "0") & " paramètres ont été modifiés!"
         End If
         ' PubParamApp already holds the new values at this point. If the save raises an error,
         ' memory and the saved settings differ until the next save.

@@ -124,7 +124,7 @@ BoutonTRSSurClic_Err:
 
       Dim NBoxSelect As Integer
 
-      Dim daTRS3 As String
+      Dim TexteRtfCodeTRS As String
       'Si toute une ligne est remplie (4 box) alors passer à la ligne suivante
       If PubParamApp.BtnChgtCodeTRSEnrichiON = True Then
 
@@ -138,26 +138,26 @@ BoutonTRSSurClic_Err:
                NBoxSelect = 1
                TopTRS = TopTRS + HBout + 10
             End If
-            daTRS3 = ConvertirTexteEnRTF(PubParamApp.BtnChgtCodeTRSTxtAvtCode & PubParamApp.LsCodeTRS(CmptBout).CodeTRS & PubParamApp.BtnChgtCodeTRSTxtApresCode & PubParamApp.BtnChgtCodeTRSTxtAvtDesign & PubParamApp.LsCodeTRS(CmptBout).Designation & PubParamApp.BtnChgtCodeTRSTxtApresDesign)
+            TexteRtfCodeTRS = ConvertirTexteEnRTF(PubParamApp.BtnChgtCodeTRSTxtAvtCode & PubParamApp.LsCodeTRS(CmptBout).CodeTRS & PubParamApp.BtnChgtCodeTRSTxtApresCode & PubParamApp.BtnChgtCodeTRSTxtAvtDesign & PubParamApp.LsCodeTRS(CmptBout).Designation & PubParamApp.BtnChgtCodeTRSTxtApresDesign)
 
             LeftCodeMachTRS = HoFirstBout + ((NBoxSelect - 1) * WLBTRS) + ((NBoxSelect - 1) * 10)
 
             ' Setting Rtf after Text replaces the plain text, so the box shows the RTF content.
             ' Tag must keep the "index|code" format that the click handler parses.
-            Dim CodeTRSLabel As New RichTextBox With {
+            Dim BoiteCodeTRS As New RichTextBox With {
              .Left = CInt(LeftCodeMachTRS),
              .Top = CInt(TopTRS),
              .Width = WLBTRS,
              .Height = HBout,
              .Text = PubParamApp.LsCodeTRS(CmptBout).CodeTRS & vbCrLf & PubParamApp.LsCodeTRS(CmptBout).Designation,
-             .Rtf = daTRS3,
+             .Rtf = TexteRtfCodeTRS,
              .BackColor = PubParamApp.LsCodeTRS(CmptBout).CouleurCodeTRS,
              .Anchor = AnchorStyles.Right Or AnchorStyles.Left,
              .Tag = Format(CmptBout, "0") & "|" & PubParamApp.LsCodeTRS(CmptBout).CodeTRS
             }
-            CodeTRSLabel.Enabled = True
-            AddHandler CodeTRSLabel.Click, AddressOf BoutonTRSSurClic
-            Me.Controls.Add(CodeTRSLabel)
+            BoiteCodeTRS.Enabled = True
+            AddHandler BoiteCodeTRS.Click, AddressOf BoutonTRSSurClic
+            Me.Controls.Add(BoiteCodeTRS)
 
          Next
       Else
@@ -171,7 +171,7 @@ BoutonTRSSurClic_Err:
 
             LeftCodeMachTRS = HoFirstBout + ((NBoxSelect - 1) * WLBTRS) + ((NBoxSelect - 1) * 10)
 
-            Dim CodeTRSLabel As New Button With {
+            Dim BoiteCodeTRS As New Button With {
              .Left = CInt(LeftCodeMachTRS),
              .Top = CInt(TopTRS),
              .Width = WLBTRS,
@@ -183,8 +183,8 @@ BoutonTRSSurClic_Err:
              .Anchor = AnchorStyles.Right Or AnchorStyles.Left,
              .Tag = Format(CmptBout, "0") & "|" & PubParamApp.LsCodeTRS(CmptBout).CodeTRS
             }
-            AddHandler CodeTRSLabel.Click, AddressOf BoutonTRSSurClic
-            Me.Controls.Add(CodeTRSLabel)
+            AddHandler BoiteCodeTRS.Click, AddressOf BoutonTRSSurClic
+            Me.Controls.Add(BoiteCodeTRS)
 
          Next
       End If

@@ -13,7 +13,6 @@ Public Class Test_ChoixCode
         Return Directory.GetFiles(Path.Combine(Dossier, "EchGP"), "ChCTRS*.TXT")
     End Function
 
-    ' Job 8
     <Fact>
     Public Sub BoutonChangementCode_UnBoutonParCodeEnArial24_LeClicEcritLeFichierEchange()
         Dim Dossier As String = PreparerDossier()

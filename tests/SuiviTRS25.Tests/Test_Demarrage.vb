@@ -28,7 +28,6 @@ Public Class Test_Demarrage
         Return Textes
     End Function
 
-    ' Job 1
     <Fact>
     Public Sub AvecParAppli_LitLesValeursIni_EnregistreEtOuvreLeSuivi()
         PreparerDossier("", "PoliceBoutonCodeTRS=Courier New" & vbCrLf & "TaillePoliceBoutonCodeTRS=18" & vbCrLf &
@@ -55,7 +54,6 @@ Public Class Test_Demarrage
         Assert.True(Menu.IsDisposed)
     End Sub
 
-    ' Job 12
     <Fact>
     Public Sub MasquerMenuON_DemarreCacheDansLaZoneDeNotification_SuiviTRSRestaure()
         PreparerDossier("MasquerMenuON=1" & vbCrLf)
@@ -72,7 +70,6 @@ Public Class Test_Demarrage
                  End Sub)
     End Sub
 
-    ' Job 2
     <Fact>
     Public Sub SansParAppli_LesQuatreCodesSontDemandesEnregistres_PuisPlusDemandes()
         PreparerDossier()
@@ -90,7 +87,6 @@ Public Class Test_Demarrage
                      {PubParamApp.CodeTRSArret, PubParamApp.CodeTRSArretNR, PubParamApp.CodeTRSTravail, PubParamApp.CodeTRSReglage})
     End Sub
 
-    ' Job 3
     <Fact>
     Public Sub RegistreVide_ChaqueCheminObligatoireEstDemandeEtEnregistre()
         Dim Dossier As String = PreparerDossier()

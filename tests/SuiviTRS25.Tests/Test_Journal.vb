@@ -8,7 +8,6 @@ Public Class Test_Journal
         FermerTout()
     End Sub
 
-    ' Job 14
     <Fact>
     Public Sub Journal_LignesParAnEtMois_ErreursCopieesDansLeJournalDesErreurs()
         PreparerDossier()

@@ -9,7 +9,6 @@ Public Class Test_Parametres
         FermerTout()
     End Sub
 
-    ' Job 10
     <Fact>
     Public Sub Enregistrer_EcritLesValeursChangeesDontLeDossierDesJournaux_EtDitCombien()
         Dim Dossier As String = PreparerDossier()

@@ -11,7 +11,6 @@ Public Class Test_SuiviMachine
         FermerTout()
     End Sub
 
-    ' Job 4
     <Fact>
     Public Sub ListeCodes_SauteLaPremiereLigneEtLesCodesFixes_FiltreLeQuatriemeChamp_ConvertitLaCouleur()
         PreparerDossier()
@@ -24,7 +23,6 @@ Public Class Test_SuiviMachine
         Assert.Equal(Color.FromArgb(255, 0, 0, 255).ToArgb(), PubParamApp.LsCodeTRS(2).CouleurCodeTRS.ToArgb())
     End Sub
 
-    ' Job 5
     <Fact>
     Public Sub FichierEtat_ArretNROuvreLeChoix_DrapeauOuAutreCodeLeFerme_PageRappelOF()
         Dim Dossier As String = PreparerDossier()
@@ -45,7 +43,6 @@ Public Class Test_SuiviMachine
                  End Sub)
     End Sub
 
-    ' Job 6
     <Fact>
     Public Sub FichierCT_EstSupprime_OuvreLeChoixSeulementAvecCodeMachine()
         Dim Dossier As String = PreparerDossier()
@@ -63,7 +60,6 @@ Public Class Test_SuiviMachine
                  End Sub)
     End Sub
 
-    ' Job 7
     <Fact>
     Public Sub FichierUD_EnvoieLeDatagrammeAuServeur()
         Dim Dossier As String = PreparerDossier()
@@ -80,7 +76,6 @@ Public Class Test_SuiviMachine
         End Using
     End Sub
 
-    ' Job 9
     <Fact>
     Public Async Function AvisDeVersion_ServeurAbsentLaisseLeLibelle_SinonDerniereOuNouvelleVersion() As Threading.Tasks.Task
         PreparerDossier()

@@ -11,7 +11,6 @@ Public Class Test_Utilitaire
         FermerTout()
     End Sub
 
-    ' Job 11
     <Fact>
     Public Sub AllumeEteint_EnvoientUnEtSix_AdresseVideDemandee()
         PreparerDossier()

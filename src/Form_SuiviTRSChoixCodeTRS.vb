@@ -19,25 +19,15 @@ Public Class Form_SuiviTRSChoixCodeTRS
       Dim TagLB As String
       TagLB = CStr(Sender.Tag)
 
-      If String.IsNullOrEmpty(TextBoxCodeMachineArretNR.Text) = False Then
-         Dim DonnCodeMachineTRS2016 As String
-         Dim DonnTRSTemp() As String
+      Dim DonnCodeMachineTRS2016 As String
+      Dim DonnTRSTemp() As String
 
-         DonnTRSTemp = Split(TagLB, "|")
-         ' The machine code comes from the label, not the hidden text box. Example payload:
-         ' "CodeMachine=M1" CRLF "CodeTRS=A2" CRLF.
-         DonnCodeMachineTRS2016 = "CodeMachine=" & LabelCodeMachine.Text & vbCrLf
-         DonnCodeMachineTRS2016 = DonnCodeMachineTRS2016 & "CodeTRS=" & DonnTRSTemp(1) & vbCrLf
-         Call TRS2016RoutineEcritFichierEchange("ChCTRS", DonnCodeMachineTRS2016, "")
-      Else
-         Dim DonnCodeMachineTRS2016 As String
-         Dim DonnTRSTemp() As String
-
-         DonnTRSTemp = Split(TagLB, "|")
-         DonnCodeMachineTRS2016 = "CodeMachine=" & LabelCodeMachine.Text & vbCrLf
-         DonnCodeMachineTRS2016 = DonnCodeMachineTRS2016 & "CodeTRS=" & DonnTRSTemp(1) & vbCrLf
-         Call TRS2016RoutineEcritFichierEchange("ChCTRS", DonnCodeMachineTRS2016, "")
-      End If
+      DonnTRSTemp = Split(TagLB, "|")
+      ' The machine code comes from the label, not the hidden text box. Example payload:
+      ' "CodeMachine=M1" CRLF "CodeTRS=A2" CRLF.
+      DonnCodeMachineTRS2016 = "CodeMachine=" & LabelCodeMachine.Text & vbCrLf
+      DonnCodeMachineTRS2016 = DonnCodeMachineTRS2016 & "CodeTRS=" & DonnTRSTemp(1) & vbCrLf
+      Call TRS2016RoutineEcritFichierEchange("ChCTRS", DonnCodeMachineTRS2016, "")
 
       ' The window closes right after the exchange file write, so one click records exactly one
       ' choice.

@@ -102,16 +102,14 @@ GestionErreurPg:
         ' the next tick.
         If String.IsNullOrEmpty(PubVAppRet) Then Exit Sub
         If PubVAppRet <> "VersionAbsente" Then
-            If PubVAppRet <> "VersionAbsente" Then
-                VMessageChangementVersion = "Votre version : " & PubParamApp.VersionAppMenu
-                ' This is a plain string comparison, so any difference, even an older version on
-                ' the server, shows the update message.
-                If PubParamApp.VersionAppMenu <> PubVAppRet Then
-                    VMessageChangementVersion &= vbCrLf & "Version actuelle : " & PubVAppRet
-                    VMessageChangementVersion &= vbCrLf & "Vous pouvez télécharger la mise à jour sur le site logiciel-suivi.example"
-                Else
-                    VMessageChangementVersion &= vbCrLf & "Vous avez la dernière version"
-                End If
+            VMessageChangementVersion = "Votre version : " & PubParamApp.VersionAppMenu
+            ' This is a plain string comparison, so any difference, even an older version on
+            ' the server, shows the update message.
+            If PubParamApp.VersionAppMenu <> PubVAppRet Then
+                VMessageChangementVersion &= vbCrLf & "Version actuelle : " & PubVAppRet
+                VMessageChangementVersion &= vbCrLf & "Vous pouvez télécharger la mise à jour sur le site logiciel-suivi.example"
+            Else
+                VMessageChangementVersion &= vbCrLf & "Vous avez la dernière version"
             End If
             LabelVersionApplication.Text = VMessageChangementVersion
         End If

@@ -81,13 +81,10 @@ GestionErreurPg:
                                 ' fewer makes the index throw and go to the handler.
                                 PubParamApp.LsCodeTRS(PubParamApp.NbCodeTRS).CodeTRS = Tablettre(0)
                                 PubParamApp.LsCodeTRS(PubParamApp.NbCodeTRS).Designation = Tablettre(1)
-                                Dim BvCouleur As Long
                                 ' The third field is a Win32 colour value with red in the low
                                 ' byte: 255 gives pure red and 16711680 gives pure blue. FromWin32
                                 ' returns it opaque, with alpha 255.
-                                BvCouleur = CLng(Tablettre(2))
-                                PubParamApp.LsCodeTRS(PubParamApp.NbCodeTRS).CouleurCodeTRS = Color.FromArgb(ColorTranslator.FromWin32(CInt(BvCouleur)).A, ColorTranslator.FromWin32(CInt(BvCouleur)).R,
-                                             ColorTranslator.FromWin32(CInt(BvCouleur)).G, ColorTranslator.FromWin32(CInt(BvCouleur)).B)
+                                PubParamApp.LsCodeTRS(PubParamApp.NbCodeTRS).CouleurCodeTRS = Color.FromArgb(ColorTranslator.FromWin32(CInt(Tablettre(2))).ToArgb())
 
                             End If
 
@@ -182,7 +179,6 @@ GestionErreurPg:
         '----------------------------------------------------------------------------------------------------------------------------------------
         'mettre sous forme traduite en Byte avec ip et port
         ClientInit = New System.Net.Sockets.UdpClient
-        DataSend = New [Byte](-1) {}
         ' Parse accepts only a literal IPv4 or IPv6 address; a host name throws and goes to the
         ' handler.
         ipAdress = System.Net.IPAddress.Parse(AdresseIP)
@@ -214,8 +210,6 @@ GestionErreurPg:
         If PubComInterceptionErrON Then On Error GoTo GestionErreurPg
         Dim MonFichierLecSuiviStream As FileStream
         Dim MonFichierLecSuivi As StreamReader
-        Dim MonFichierLecSuiviStreamPrt1 As FileStream
-        Dim MonFichierLecSuiviPrt1 As StreamReader
         Dim LignLec As String
         Dim BvSplit() As String
         Dim TxtAffEncour As String
@@ -227,16 +221,13 @@ GestionErreurPg:
         '----------------------------------------------------------------------------------------------------------------------------------------
 
 ReReadErr:
-        ' Both readers open with FileShare.ReadWrite so the status file can be read while another
-        ' process still has it open for writing. Only the second reader is parsed.
-        MonFichierLecSuiviStream = New FileStream(NomFichierTxt, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-        MonFichierLecSuivi = New StreamReader(MonFichierLecSuiviStream)
-
         TxtAffEncour = ""
         ' Reset on every attempt, since a retry jumps back to the label above.
         ObservateurFichierSuiviTRSChangementRoutine = False
-        MonFichierLecSuiviStreamPrt1 = New FileStream(NomFichierTxt, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-        MonFichierLecSuiviPrt1 = New StreamReader(MonFichierLecSuiviStreamPrt1)
+        ' The reader opens with FileShare.ReadWrite so the status file can be read while another
+        ' process still has it open for writing.
+        MonFichierLecSuiviStream = New FileStream(NomFichierTxt, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+        MonFichierLecSuivi = New StreamReader(MonFichierLecSuiviStream)
 
         ' Tag names stack here by depth. Index 0 is the outer tag, and only the name at index 1 is
         ' interpreted. More than 11 nested levels overflows the array and counts as a failed
@@ -247,7 +238,7 @@ ReReadErr:
         StFicMac = Nothing
         BoTxtAff = False
         Do
-            LignLec = MonFichierLecSuiviPrt1.ReadLine
+            LignLec = MonFichierLecSuivi.ReadLine
             ' Left$ of Nothing gives "", so the final read at end of file falls into Case Else
             ' before the loop exits.
             Select Case Left$(LignLec, 1)
@@ -332,7 +323,6 @@ ReReadErr:
             End Select
 
         Loop Until LignLec Is Nothing
-        MonFichierLecSuiviPrt1.Close()
         MonFichierLecSuivi.Close()
 
         'test des 2 codes TRS récupérés
@@ -389,7 +379,6 @@ GestionErreurPg:
         NEssai = NEssai + 1
         If NEssai < 10 Then
             If MonFichierLecSuivi IsNot Nothing Then MonFichierLecSuivi.Close()
-            If MonFichierLecSuiviPrt1 IsNot Nothing Then MonFichierLecSuiviPrt1.Close()
             System.Threading.Thread.Sleep(99)
             Resume ReReadErr
         End If

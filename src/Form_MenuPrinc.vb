@@ -53,7 +53,7 @@ ErrorHandler:
     End Sub
 
     Private Sub Form_MenuPrinc_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim titre As String = ""
+        Dim Reponse As String = ""
         Dim FolderDlg As New FolderBrowserDialog
         Dim FichierDlg As New OpenFileDialog
         'Version Appli
@@ -84,11 +84,11 @@ ErrorHandler:
             MessageBox.Show(Form.ActiveForm, "Merci de définir le chemin vers le dossier de suivi des tablettes TRS (EchTab par exemple)",
                                "Donnée obligatoire!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FolderDlg.ShowDialog()
-            titre = FolderDlg.SelectedPath
+            Reponse = FolderDlg.SelectedPath
             ' An empty selection means no folder was chosen; the setting is mandatory, so the
             ' application quits.
-            If String.IsNullOrEmpty(titre) Then QuitterApplication()
-            PubParamApp.ChemEtNomTabTRS = titre
+            If String.IsNullOrEmpty(Reponse) Then QuitterApplication()
+            PubParamApp.ChemEtNomTabTRS = Reponse
         End If
         PubParamApp.DosEchgeGPSuiviTRS = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.DosEchgeGPSuiviTRSClef, "")
         If String.IsNullOrEmpty(PubParamApp.DosEchgeGPSuiviTRS) Then
@@ -98,9 +98,9 @@ ErrorHandler:
             FolderDlg.SelectedPath = PubParamApp.ChemEtNomTabTRS
             ' Cancel leaves the tablet folder in SelectedPath, so it quits here as an empty answer does.
             If FolderDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
-            titre = FolderDlg.SelectedPath
-            If String.IsNullOrEmpty(titre) Then QuitterApplication()
-            PubParamApp.DosEchgeGPSuiviTRS = titre
+            Reponse = FolderDlg.SelectedPath
+            If String.IsNullOrEmpty(Reponse) Then QuitterApplication()
+            PubParamApp.DosEchgeGPSuiviTRS = Reponse
         End If
         PubParamApp.ChemEnNomFicLsCodeTRS = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.ChemEnNomFicLsCodeTRSClef, "")
         If String.IsNullOrEmpty(PubParamApp.ChemEnNomFicLsCodeTRS) Then
@@ -111,9 +111,9 @@ ErrorHandler:
             ' the machine file and the INI file.
             FichierDlg.InitialDirectory = PubParamApp.ChemEtNomTabTRS
             FichierDlg.ShowDialog()
-            titre = FichierDlg.FileName
-            If String.IsNullOrEmpty(titre) Then QuitterApplication()
-            PubParamApp.ChemEnNomFicLsCodeTRS = titre
+            Reponse = FichierDlg.FileName
+            If String.IsNullOrEmpty(Reponse) Then QuitterApplication()
+            PubParamApp.ChemEnNomFicLsCodeTRS = Reponse
         End If
         PubParamApp.FicCodeMacSuivi = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.FicCodeMacSuiviClef, "")
         If String.IsNullOrEmpty(PubParamApp.FicCodeMacSuivi) = True Then
@@ -123,9 +123,9 @@ ErrorHandler:
             FichierDlg.InitialDirectory = PubParamApp.ChemEtNomTabTRS
             ' Cancel leaves the file chosen before in FileName, so it quits here as an empty answer does.
             If FichierDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
-            titre = FichierDlg.FileName
-            If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-            PubParamApp.FicCodeMacSuivi = titre
+            Reponse = FichierDlg.FileName
+            If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+            PubParamApp.FicCodeMacSuivi = Reponse
         End If
         ' The machine code is the file name without its extension, e.g. "...\Machines\M12.txt"
         ' gives "M12".
@@ -140,9 +140,9 @@ ErrorHandler:
                 FichierDlg.Filter = "Fichier ini (*.Ini)|*.Ini"
                 FichierDlg.InitialDirectory = PubParamApp.ChemEtNomTabTRS
                 If FichierDlg.ShowDialog() <> DialogResult.OK Then QuitterApplication()
-                titre = FichierDlg.FileName
-                If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-                PubParamApp.ChemEnNomFicParAppli = titre
+                Reponse = FichierDlg.FileName
+                If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+                PubParamApp.ChemEnNomFicParAppli = Reponse
             End If
         End If
         If PubParamApp.ChemEnNomFicParAppli <> "NonDefini" Then
@@ -178,31 +178,31 @@ ErrorHandler:
             If String.IsNullOrEmpty(PubParamApp.CodeTRSArret) = True Then
                 ' InputBox returns "" on Cancel, and clearing the proposed default also gives "",
                 ' so both lead to quitting.
-                titre = InputBox("Merci d'entrer le Code TRS correpondant aux arrêt normaux (WE et jours fériés" & vbCrLf _
+                Reponse = InputBox("Merci d'entrer le Code TRS correpondant aux arrêt normaux (WE et jours fériés" & vbCrLf _
                                          & "Normalement, vous ne devriez pas les changer sans les avoir au préalable définis dans l'application TRS", "OBLIGATOIRE", "ARRET")
-                If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-                PubParamApp.CodeTRSArret = titre
+                If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+                PubParamApp.CodeTRSArret = Reponse
             End If
             PubParamApp.CodeTRSArretNR = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.CodeTRSArretNRClef, "")
             If String.IsNullOrEmpty(PubParamApp.CodeTRSArretNR) = True Then
-                titre = InputBox("Merci d'entrer le Code TRS correpondant aux arrêt non renseignés" & vbCrLf _
+                Reponse = InputBox("Merci d'entrer le Code TRS correpondant aux arrêt non renseignés" & vbCrLf _
                                          & "Normalement, vous ne devriez pas les changer sans les avoir au préalable définis dans l'application TRS", "OBLIGATOIRE", "ARRETNR")
-                If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-                PubParamApp.CodeTRSArretNR = titre
+                If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+                PubParamApp.CodeTRSArretNR = Reponse
             End If
             PubParamApp.CodeTRSTravail = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.CodeTRSTravailClef, "")
             If String.IsNullOrEmpty(PubParamApp.CodeTRSTravail) = True Then
-                titre = InputBox("Merci d'entrer le Code TRS correpondant au travail" & vbCrLf _
+                Reponse = InputBox("Merci d'entrer le Code TRS correpondant au travail" & vbCrLf _
                                        & "Normalement, vous ne devriez pas les changer sans les avoir au préalable définis dans l'application TRS", "OBLIGATOIRE", "DPROD")
-                If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-                PubParamApp.CodeTRSTravail = titre
+                If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+                PubParamApp.CodeTRSTravail = Reponse
             End If
             PubParamApp.CodeTRSReglage = Registry.GetValue(PubParamApp.NomClefSuivTRS25, PubParamApp.CodeTRSReglageClef, "")
             If String.IsNullOrEmpty(PubParamApp.CodeTRSReglage) = True Then
-                titre = InputBox("Merci d'entrer le Code TRS correpondant au règlage" & vbCrLf _
+                Reponse = InputBox("Merci d'entrer le Code TRS correpondant au règlage" & vbCrLf _
                                        & "Normalement, vous ne devriez pas les changer sans les avoir au préalable définis dans l'application TRS", "OBLIGATOIRE", "REGL")
-                If String.IsNullOrEmpty(titre) = True Then QuitterApplication()
-                PubParamApp.CodeTRSReglage = titre
+                If String.IsNullOrEmpty(Reponse) = True Then QuitterApplication()
+                PubParamApp.CodeTRSReglage = Reponse
             End If
         End If
         ' Saved only once every value is known, before the components and tracking screen that

@@ -54,8 +54,8 @@ BoutonTRSSurClic_Err:
       'Pour avoir la fenêtre derrière les autres en mode projet, devant en mode run
       If PubComInterceptionErrON = True Then Me.TopMost = True
       Dim HBout As Integer
-      Dim HoFirstBout As Long
-      Dim TopFirstBout As Long
+      Dim HoFirstBout As Integer
+      Dim TopFirstBout As Integer
       Dim WLBTRS As Integer
       Dim NbLig As Integer
 
@@ -108,9 +108,9 @@ BoutonTRSSurClic_Err:
          TaillePolice = PubParamApp.TaillePoliceBoutonCodeTRS
       End If
 
-      Dim TopTRS As Long
+      Dim TopTRS As Integer
 
-      Dim LeftCodeMachTRS As Long
+      Dim LeftCodeMachTRS As Integer
 
       Dim NBoxSelect As Integer
 
@@ -135,8 +135,8 @@ BoutonTRSSurClic_Err:
             ' Setting Rtf after Text replaces the plain text, so the box shows the RTF content.
             ' Tag must keep the "index|code" format that the click handler parses.
             Dim BoiteCodeTRS As New RichTextBox With {
-             .Left = CInt(LeftCodeMachTRS),
-             .Top = CInt(TopTRS),
+             .Left = LeftCodeMachTRS,
+             .Top = TopTRS,
              .Width = WLBTRS,
              .Height = HBout,
              .Text = PubParamApp.LsCodeTRS(CmptBout).CodeTRS & vbCrLf & PubParamApp.LsCodeTRS(CmptBout).Designation,
@@ -162,8 +162,8 @@ BoutonTRSSurClic_Err:
             LeftCodeMachTRS = HoFirstBout + ((NBoxSelect - 1) * WLBTRS) + ((NBoxSelect - 1) * 10)
 
             Dim BoiteCodeTRS As New Button With {
-             .Left = CInt(LeftCodeMachTRS),
-             .Top = CInt(TopTRS),
+             .Left = LeftCodeMachTRS,
+             .Top = TopTRS,
              .Width = WLBTRS,
              .Height = HBout,
              .Text = PubParamApp.LsCodeTRS(CmptBout).CodeTRS & vbCrLf & PubParamApp.LsCodeTRS(CmptBout).Designation,

@@ -2685,15 +2685,9 @@ ERREUR:
     ''' <param name="NbSeconde">Contient le nombre de seconde à patienter</param>
     ''' <remarks></remarks>
     Public Sub PauseEnSeconde(ByVal NbSeconde As Decimal)
-        Dim HeureActu As Date
-        Dim HeureLiberation As Date
-
         If PubComInterceptionErrON Then
             On Error GoTo ERREUR
         End If
-
-        HeureActu = Now()
-        HeureLiberation = DateAdd(DateInterval.Second, NbSeconde, HeureActu)
 
         Threading.Thread.Sleep(NbSeconde * 1000)
 

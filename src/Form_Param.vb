@@ -139,12 +139,12 @@ TraitErr:
     Private Sub DefFicCodeMacSuivi()
         If PubComInterceptionErrON Then On Error GoTo TraitErr
         ' File choice, limited to .txt files.
-        Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
-        FileBrowserDialog.Filter = "Fichier texte (*.txt)|*.txt"
+        Dim FichierDlg As OpenFileDialog = New OpenFileDialog
+        FichierDlg.Filter = "Fichier texte (*.txt)|*.txt"
         ' The box holds a file path, so the dialog starts in that file's folder.
-        If String.IsNullOrEmpty(FicCodeMacSuivi.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(FicCodeMacSuivi.Text)
-        FileBrowserDialog.ShowDialog()
-        Dim Resultat As String = FileBrowserDialog.FileName
+        If String.IsNullOrEmpty(FicCodeMacSuivi.Text) = False Then FichierDlg.InitialDirectory = IO.Path.GetDirectoryName(FicCodeMacSuivi.Text)
+        FichierDlg.ShowDialog()
+        Dim Resultat As String = FichierDlg.FileName
         ' FileName stays empty on Cancel, so the box keeps its previous value.
         If String.IsNullOrEmpty(Resultat) Then Exit Sub
         FicCodeMacSuivi.Text = Resultat
@@ -163,11 +163,11 @@ TraitErr:
     '----------------------------------------------------------------
     Private Sub DefChemEnNomFicLsCodeTRS()
         If PubComInterceptionErrON Then On Error GoTo TraitErr
-        Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
-        FileBrowserDialog.Filter = "Fichier texte (*.txt)|*.txt"
-        If String.IsNullOrEmpty(ChemEnNomFicLsCodeTRS.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicLsCodeTRS.Text)
-        FileBrowserDialog.ShowDialog()
-        Dim Resultat As String = FileBrowserDialog.FileName
+        Dim FichierDlg As OpenFileDialog = New OpenFileDialog
+        FichierDlg.Filter = "Fichier texte (*.txt)|*.txt"
+        If String.IsNullOrEmpty(ChemEnNomFicLsCodeTRS.Text) = False Then FichierDlg.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicLsCodeTRS.Text)
+        FichierDlg.ShowDialog()
+        Dim Resultat As String = FichierDlg.FileName
         If String.IsNullOrEmpty(Resultat) Then Exit Sub
         ChemEnNomFicLsCodeTRS.Text = Resultat
         Exit Sub
@@ -185,12 +185,12 @@ TraitErr:
     '----------------------------------------------------------------
     Private Sub DefChemEnNomFicParAppli()
         If PubComInterceptionErrON Then On Error GoTo TraitErr
-        Dim FileBrowserDialog As OpenFileDialog = New OpenFileDialog
+        Dim FichierDlg As OpenFileDialog = New OpenFileDialog
         ' Only .Ini files are offered for the application settings file.
-        FileBrowserDialog.Filter = "Fichier Ini (*.Ini)|*.Ini"
-        If String.IsNullOrEmpty(ChemEnNomFicParAppli.Text) = False Then FileBrowserDialog.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicParAppli.Text)
-        FileBrowserDialog.ShowDialog()
-        Dim Resultat As String = FileBrowserDialog.FileName
+        FichierDlg.Filter = "Fichier Ini (*.Ini)|*.Ini"
+        If String.IsNullOrEmpty(ChemEnNomFicParAppli.Text) = False Then FichierDlg.InitialDirectory = IO.Path.GetDirectoryName(ChemEnNomFicParAppli.Text)
+        FichierDlg.ShowDialog()
+        Dim Resultat As String = FichierDlg.FileName
         If String.IsNullOrEmpty(Resultat) Then Exit Sub
         ChemEnNomFicParAppli.Text = Resultat
         Exit Sub
